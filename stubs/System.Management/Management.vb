@@ -45,7 +45,7 @@ Namespace System.Management
         ''' </summary>
         Public Function [Get]() As List(Of ManagementObject)
             Dim reading = Task.Run(Function() Query(queryString))
-            If Not reading.Wait(Options.Timeout) Then Throw New ManagementException("Timed out")
+            If Not CType(reading, IAsyncResult).AsyncWaitHandle.WaitOne(Options.Timeout) Then Throw New ManagementException("Timed out")
             Return reading.GetAwaiter().GetResult()
         End Function
 
