@@ -181,12 +181,13 @@ Public Class Form1
 SEM_ICEL:
                     Else
 DEJ_IZPIT_NOKO_PREDNO:
-                        If CheckBox_Not_Notning.Checked = True Then
+                        If CheckBox_Not_Notning.Checked = False Then
                             NABOR.SubItems.Add("No Information available")
+                        Else
+                            ' "Hide items with no values" jumps past the Add, so the property gets
+                            ' no row, but it has already been counted in o.
+                            GoTo JST_MOJ
                         End If
-                        ' Jumps past the Add, so a property without a value never gets a row, but
-                        ' it has already been counted in o.
-                        GoTo JST_MOJ
                     End If
 ZAKLJUCEK:
                     Seznam.Items.Add(NABOR)
