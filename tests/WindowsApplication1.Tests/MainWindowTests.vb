@@ -82,6 +82,8 @@ Public Class MainWindowTests
     <Fact>
     Sub ExitEndsTheProgram()
         OnUiThread(Sub()
+                       ' My.Application makes a new main window, as at start, not the last test's one.
+                       Global.WindowsApplication1.My.MyProject.Forms.Form1 = Nothing
                        UseWmiData(Nothing)
                        Dim window As WindowsApplication1.Form1 = Nothing
                        Using clickExit As New System.Windows.Forms.Timer With {.Interval = 100}

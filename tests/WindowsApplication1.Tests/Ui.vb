@@ -85,7 +85,7 @@ Module Ui
 
     ''' <summary>
     ''' Runs action while answering each modal window it opens, in turn, with the button whose
-    ''' text holds the next of answers. Returns each window's title, and its message for a
+    ''' text (without its "&") is the next of answers. Returns each window's title, and its message for a
     ''' message box, as "Title: message".
     ''' </summary>
     Function Answering(ByVal action As Action, ByVal ParamArray answers As String()) As List(Of String)
