@@ -832,9 +832,8 @@ JST_MOJ:
     ''' content already in the chosen file and adds after it.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        SaveFileDialog1.ShowDialog()
-        ' Cancelling before any file was chosen leaves FileName empty.
-        If SaveFileDialog1.FileName = "" Then
+        ' Cancelling writes nothing, even when an earlier export left its FileName set.
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK OrElse SaveFileDialog1.FileName = "" Then
             Exit Sub
         End If
         Ustavi = False

@@ -32,6 +32,13 @@ Public Class ExportTests
                        Assert.Equal({"Export data to a text file"}, shown)
                        Assert.Empty(Directory.GetFileSystemEntries(folder))
                        Assert.Empty(Application.OpenForms.OfType(Of WindowsApplication1.Nalaganje))
+                       ' Cancelling after an export leaves the file that export wrote as it was.
+                       Dim file = Path.Combine(folder, "export.txt")
+                       window.SaveFileDialog1.FileName = file
+                       Answering(AddressOf window.Button1.PerformClick, "Save", "OK")
+                       Dim exported = IO.File.ReadAllText(file)
+                       Answering(AddressOf window.Button1.PerformClick, "Cancel")
+                       Assert.Equal(exported, IO.File.ReadAllText(file))
                    End Sub)
     End Sub
 End Class
