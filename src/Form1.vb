@@ -150,30 +150,29 @@ Public Class Form1
                         ' each element followed by a space: a UInt16 array {3, 5} becomes "3 5 ".
                         ' Any other array type falls to ToString and shows its type name, such as
                         ' "System.UInt32[]".
-                        Dim ARRAY As String = myProperty.Value.GetType.ToString
+                        Dim valueTypeName As String = myProperty.Value.GetType.ToString
 
-                        If ARRAY = "System.String[]" Then
+                        If valueTypeName = "System.String[]" Then
 
-                            Dim cores As String() = CType(myProperty.Value, String())
-                            Dim Core2 As String = ""
+                            Dim joined As String = ""
 
-                            For Each core As String In cores
-                                Core2 &= core & " "
+                            For Each element As String In myProperty.Value
+                                joined &= element & " "
                             Next
-                            NABOR.SubItems.Add(Core2)
-                        ElseIf ARRAY = "System.UInt16[]" Then
+                            NABOR.SubItems.Add(joined)
+                        ElseIf valueTypeName = "System.UInt16[]" Then
 
-                            Dim Core2 As String = ""
-                            For Each core As UInt16 In myProperty.Value
-                                Core2 &= Convert.ToString(core) & " "
+                            Dim joined As String = ""
+                            For Each element As UInt16 In myProperty.Value
+                                joined &= Convert.ToString(element) & " "
                             Next
-                            NABOR.SubItems.Add(Core2)
-                        ElseIf ARRAY = "System.Byte[]" Then
-                            Dim Core2 As String = ""
-                            For Each core As Byte In myProperty.Value
-                                Core2 &= Convert.ToString(core) & " "
+                            NABOR.SubItems.Add(joined)
+                        ElseIf valueTypeName = "System.Byte[]" Then
+                            Dim joined As String = ""
+                            For Each element As Byte In myProperty.Value
+                                joined &= Convert.ToString(element) & " "
                             Next
-                            NABOR.SubItems.Add(Core2)
+                            NABOR.SubItems.Add(joined)
                         Else
                             NABOR.SubItems.Add(myProperty.Value.ToString)
                         End If
