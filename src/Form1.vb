@@ -911,8 +911,7 @@ JST_MOJ:
     ''' </summary>
     Private Sub BackgroundWorker_Verzija_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_Verzija.RunWorkerCompleted
         Try
-            ' CStr is needed because Trenutna_Verzija is declared without a type.
-            If New Version(Verzija_na_Voljo) > New Version(CStr(Trenutna_Verzija)) Then Me.Text = Standardni_Naslov & "    [NEW version available: " & Verzija_na_Voljo & "]"
+            If New Version(Verzija_na_Voljo) > New Version(Trenutna_Verzija) Then Me.Text = Standardni_Naslov & "    [NEW version available: " & Verzija_na_Voljo & "]"
 
         Catch ex As Exception
 
